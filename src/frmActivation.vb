@@ -108,7 +108,7 @@ Public Class frmActivation
         Dim DrivesObj As Object
         Dim cVol As Object
         Dim SerialNum As String
-        FsoObj = Activator.CreateInstance(Type.GetTypeFromProgID("Scripting.FileSystemObject"))
+        FsoObj = CreateObject("Scripting.FileSystemObject")
         DrivesObj = FsoObj.GetType().InvokeMember("Drives", Reflection.BindingFlags.GetProperty, Nothing, FsoObj, Nothing)
         SerialNum = Nothing
         For Each cVol In DrivesObj

@@ -296,6 +296,9 @@ Err_Handler:
         WebPage("https://www.paypal.com/cgi-bin/webscr?cmd=_xclick&business=donations%40blocker-help%2eexample&item_name=magicJackBlocker&amount=5%2e00&page_style=PayPal&no_shipping=1&return=http%3a%2f%2fwww%2edownload%2ecom&no_note=1&currency_code=USD&lc=US&bn=PP%2dBuyNowBF&charset=UTF%2d8")
     End Sub
 
+    Private Sub WebPage(ByVal address As String)
+        Process.Start("IEXPLORE.EXE", address)
+    End Sub
 
     Private Sub HelpMenuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenuToolStripMenuItem.Click
 

@@ -652,6 +652,10 @@ Public Class frmQuickDial
     End Sub
 
     Dim mouseOffset As Point
+    Private Sub frmQuickDial_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mouseOffset = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub frmQuickDial_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim mousePos As Point = Control.MousePosition

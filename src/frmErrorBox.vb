@@ -1,0 +1,3 @@
+Public Class frmErrorBox
+
+End Class
