@@ -79,13 +79,13 @@ Public Class frmHelp
         ' A missing file raises an error that is skipped, so the remaining files are still
         ' deleted.
         On Error Resume Next
-        My.Computer.FileSystem.DeleteFile(HelpImageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+        FileIO.FileSystem.DeleteFile(HelpImageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                           Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
-        My.Computer.FileSystem.DeleteFile(NoHelpPageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+        FileIO.FileSystem.DeleteFile(NoHelpPageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                           Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
-        My.Computer.FileSystem.DeleteFile(HelpPageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+        FileIO.FileSystem.DeleteFile(HelpPageFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                            Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
-        My.Computer.FileSystem.DeleteFile(HelpInfo, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+        FileIO.FileSystem.DeleteFile(HelpInfo, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                            Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
 
     End Sub
@@ -170,7 +170,7 @@ Public Class frmHelp
                 ' Removing the old list first means a download that leaves no file makes
                 ' LoadHelpMenu fall back to "Online Help Unavailable" instead of showing an
                 ' out-of-date list.
-                My.Computer.FileSystem.DeleteFile((HelpInfo), Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+                FileIO.FileSystem.DeleteFile((HelpInfo), Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                           Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
 

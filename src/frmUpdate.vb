@@ -73,7 +73,7 @@ Public Class frmUpdate
 
         objHttpResponse.Close()
         If My.Computer.FileSystem.FileExists(SaveFileName) Then
-            My.Computer.FileSystem.DeleteFile(SaveFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            FileIO.FileSystem.DeleteFile(SaveFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         End If
         My.Computer.Network.DownloadFile(UpdateFileName, _
                            SaveFileName)
@@ -182,7 +182,7 @@ Err:
         Select Case Button1.Text
             Case "Download" 'DOWNLOAD
                 If My.Computer.FileSystem.FileExists(DownLoadFileName) Then
-                    My.Computer.FileSystem.DeleteFile(DownLoadFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                    FileIO.FileSystem.DeleteFile(DownLoadFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                 End If
                 Button1.Text = "Stop"
                 Button2.Enabled = False
@@ -354,7 +354,7 @@ Err:
         If tempfolderOK = True Then My.Computer.FileSystem.DeleteDirectory(WorkingFolder & "update", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         My.Computer.FileSystem.CreateDirectory(WorkingFolder & "update")
         Dim installOK As Boolean = My.Computer.FileSystem.FileExists(InstallFileName)
-        If installOK = True Then My.Computer.FileSystem.DeleteFile(InstallFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+        If installOK = True Then FileIO.FileSystem.DeleteFile(InstallFileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         Button1.Enabled = False
         Button2.Enabled = False
         FileDownloadName = "Install Program"
