@@ -7,8 +7,9 @@ root=$(cd "$(dirname "$0")" && pwd)
 out=$root/out
 dotnet build "$root/src/MagicJackBlocker.vbproj" -o "$out/app" -nologo -v q
 dotnet build "$root/stubs/WindowsHost/WindowsHost.vbproj" -o "$out/app" -nologo -v q
+dotnet build "$root/stubs/mono-webkit/mono-webkit.vbproj" -o "$out/app" -nologo -v q
 
-export MONO_IOMAP=all
+export MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit PATH="$root/stubs:$PATH"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &
   trap "kill $! 2>/dev/null" EXIT
@@ -23,5 +24,5 @@ case "${1:-start}" in
     dotnet build "$root/tests/Tests.vbproj" -o "$out/tests" -nologo -v q
     runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe)
     cd "$out/tests"
-    mono "$runner" MagicJackBlocker.Tests.dll "${@:2}" ;;
+    mono "$runner" MagicJackBlocker.Tests.dll -noshadow "${@:2}" ;;
 esac

@@ -17,7 +17,7 @@ Public Module UI
             Dim ready As New ManualResetEvent(False)
             Dim loopThread As New Thread(Sub()
                                              Host = New Form()
-                                             Host.CreateControl()
+                                             Dim handle As IntPtr = Host.Handle
                                              ready.Set()
                                              Application.Run()
                                          End Sub)
