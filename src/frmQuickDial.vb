@@ -468,7 +468,7 @@ Public Class frmQuickDial
         If Len(tmpnumber) = 10 Then
             txtPhoneNumber.BackColor = Color.White
         Else
-            txtPhoneNumber.BackColor = Color.LightGray
+            txtPhoneNumber.BackColor = Color.Red
         End If
 
     End Sub
