@@ -8,21 +8,39 @@ out=$root/out
 dotnet build "$root/src/MagicJackBlocker.vbproj" -o "$out/app" -nologo -v q
 dotnet build "$root/stubs/WindowsHost/WindowsHost.vbproj" -o "$out/app" -nologo -v q
 dotnet build "$root/stubs/mono-webkit/mono-webkit.vbproj" -o "$out/app" -nologo -v q
+dotnet build "$root/stubs/Sites/Sites.vbproj" -o "$out/sites" -nologo -v q
+dotnet build "$root/stubs/Installer/Installer.vbproj" -o "$out/installer" -nologo -v q
+update=$out/sites/www.updates-site.example/update
+mkdir -p "$update/update"
+cp "$out/installer/Installer.exe" "$update/Install.exe"
+cp "$out/installer/Installer.exe" "$update/update/setup.exe"
+# The tests keep a home of their own. Windows always has the Uninstall key, which
+# frmUpdate.CheckInstall reads; Mono's registry lacks it.
+rm -rf "$out/home"
+for home in ~ "$out/home"; do
+  mkdir -p "$home/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/uninstall"
+done
 
 export MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit PATH="$root/stubs:$PATH"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &
-  trap "kill $! 2>/dev/null" EXIT
+  xvfb=$!
   export DISPLAY=:77
 fi
+
+# The web sites' stand-in, reached by the program alone through http_proxy.
+mono "$out/sites/Sites.exe" 8931 > "$out/sites.log" &
+sites=$!
+trap "kill $sites ${xvfb:-} 2>/dev/null" EXIT
+proxy=http://127.0.0.1:8931/
 
 case "${1:-start}" in
   start)
     cd "$out/app"
-    mono MagicJackBlocker.exe ;;
+    http_proxy=$proxy mono MagicJackBlocker.exe ;;
   test)
     dotnet build "$root/tests/Tests.vbproj" -o "$out/tests" -nologo -v q
     runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe)
     cd "$out/tests"
-    mono "$runner" MagicJackBlocker.Tests.dll -noshadow "${@:2}" ;;
+    HOME=$out/home http_proxy=$proxy mono "$runner" MagicJackBlocker.Tests.dll -noshadow "${@:2}" ;;
 esac
