@@ -22,6 +22,7 @@ for home in ~ "$out/home"; do
 done
 
 export MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit PATH="$root/stubs:$PATH"
+[ -e /proc/asound/card0 ] || export ALSA_CONFIG_PATH="/usr/share/alsa/alsa.conf:$root/stubs/asound.conf"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &
   xvfb=$!
