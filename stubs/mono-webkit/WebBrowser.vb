@@ -3,7 +3,7 @@
 ' the program's folder, creates Mono.WebKit.WebBrowser and casts it to IWebBrowser. It renders
 ' nothing: Navigation.Go loads the address (http through the proxy that http_proxy names, or a
 ' local file), raises ProgressChanged and LoadFinished, and Document.Body.InnerText gives the
-' page's text without its tags.
+' page's text as it shows: without its tags, white space collapsed.
 ' Visual Basic cannot implement IWebBrowser itself (its CreateNewWindow event's handler returns a
 ' value), so the interfaces are answered by a proxy that calls the member of the same name on
 ' Engine or Page; a member they lack, never called by Windows Forms or the program, answers its
@@ -86,7 +86,8 @@ Public Class Page
     Public ReadOnly Property InnerText As String
         Get
             Dim content As Match = Regex.Match(InnerHTML, "<body[^>]*>(.*)</body>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
-            Return WebUtility.HtmlDecode(Regex.Replace(If(content.Success, content.Groups(1).Value, InnerHTML), "<[^>]*>", ""))
+            ' As a page shows it: without tags, each run of white space one space.
+            Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(If(content.Success, content.Groups(1).Value, InnerHTML), "<[^>]*>", "")), "\s+", " ")
         End Get
     End Property
 End Class
