@@ -34,6 +34,8 @@ mono "$out/sites/Sites.exe" 8931 > "$out/sites.log" &
 sites=$!
 trap "kill $sites ${xvfb:-} 2>/dev/null" EXIT
 proxy=http://127.0.0.1:8931/
+# The licence check takes a site it cannot reach as offline, so the sites answer first.
+for _ in $(seq 50); do grep -q listening "$out/sites.log" && break; sleep 0.2; done
 
 case "${1:-start}" in
   start)
