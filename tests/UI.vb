@@ -10,15 +10,14 @@ End Class
 
 ''' <summary>
 ''' Closes the forms the tests leave open, once they have all run, while the display is still
-''' there: Mono's forms and tray icons left to be finalized with the test domain fail and keep
-''' the domain from unloading.
+''' there: Mono's forms left to be finalized with the test domain fail and keep the domain from
+''' unloading.
 ''' </summary>
 Public Class FormsLeftOpen
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Run(Sub()
-                App.Forms.frmUpdate.UpdateIcon.Visible = False
                 For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
                     form.Dispose()
                 Next

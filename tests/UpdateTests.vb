@@ -14,10 +14,15 @@ Public Class UpdateTests
     End Sub
 
     ''' <summary>
-    ''' Each test gets a fresh Update window.
+    ''' Each test gets a fresh Update window. Its tray icon goes first, as Exit does it: Mono's
+    ''' NotifyIcon does not join the form's components, and one left to be finalized with the
+    ''' test domain fails once the display connection is gone.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        Run(Sub() App.Forms.frmUpdate = Nothing)
+        Run(Sub()
+                App.Forms.frmUpdate.UpdateIcon.Dispose()
+                App.Forms.frmUpdate = Nothing
+            End Sub)
     End Sub
 
     Private Function InstallerRuns() As String()
