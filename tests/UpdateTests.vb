@@ -30,6 +30,14 @@ Public Class UpdateTests
     End Function
 
     ''' <summary>
+    ''' Waits until the installer stand-in has logged a run as the named program after the first
+    ''' runs lines of its log.
+    ''' </summary>
+    Private Function InstallerRanAs(ByVal program As String, ByVal runs As Integer) As Boolean
+        Return WaitFor(Function() InstallerRuns().Skip(runs).Any(Function(line) line.EndsWith(program)))
+    End Function
+
+    ''' <summary>
     ''' Finds the update, then clicks its balloon, a window titled with the balloon's text, while
     ''' the forms run, until the click has failed to install.
     ''' </summary>
@@ -79,7 +87,7 @@ Public Class UpdateTests
             Assert.True(ended)
         End Using
         Assert.True(File.Exists(WorkingFolder & "Install.exe"))
-        Assert.True(WaitFor(Function() InstallerRuns().Skip(runs).Any(Function(line) line.EndsWith("Install.exe"))))
+        Assert.True(InstallerRanAs("Install.exe", runs))
     End Sub
 
     <Fact>
@@ -105,7 +113,7 @@ Public Class UpdateTests
         ' 7za runs beside the program.
         Assert.True(WaitFor(Function() File.Exists(WorkingFolder & "update/setup.exe")))
         Assert.Empty(Answering(DialogResult.OK, Sub() App.Forms.frmUpdate.Button1.PerformClick()))
-        Assert.True(WaitFor(Function() InstallerRuns().Skip(runs).Any(Function(line) line.EndsWith("setup.exe"))))
+        Assert.True(InstallerRanAs("setup.exe", runs))
         Run(Sub() Assert.True(App.Forms.frmUpdate.Button2.Enabled))
     End Sub
 
@@ -119,7 +127,7 @@ Public Class UpdateTests
         End Using
         Try
             Assert.Equal({"You must first uninstall the old Version."}, Answering(DialogResult.OK, Sub() App.Forms.frmUpdate.CheckInstall()))
-            Assert.True(WaitFor(Function() InstallerRuns().Skip(runs).Any(Function(line) line.EndsWith("Installer.exe"))))
+            Assert.True(InstallerRanAs("Installer.exe", runs))
         Finally
             Registry.CurrentUser.DeleteSubKeyTree(UninstallKey & "magicJack Blocker")
         End Try
