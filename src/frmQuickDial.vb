@@ -586,8 +586,8 @@ Public Class frmQuickDial
 
         lvNumbers.Items.Item(index).Remove()
         lvNumbers.Items.Item(index - 1).Remove()
-        lvNumbers.Items.Insert(lvNumbers.Items.Count - 1, item2) 'item2 for +1 value
-        lvNumbers.Items.Insert(lvNumbers.Items.Count - 1, item1) 'item1 for -1 index value
+        lvNumbers.Items.Insert(index - 1, item2) 'item2 for +1 value
+        lvNumbers.Items.Insert(index, item1) 'item1 for -1 index value
         lvNumbers.Focus()
         lvNumbers.Items.Item(index - 1).EnsureVisible()
         lvNumbers.Items.Item(index - 1).Selected = True

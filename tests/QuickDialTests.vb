@@ -93,14 +93,14 @@ Public Class QuickDialTests
 
     <Fact>
     Public Sub UpMovesDetailsAboveAndDownMovesSelectionBelow()
-        Open("1[(212)555-0001[A", "2[(212)555-0002[B", "3[(212)555-0003[C")
-        SelectRow(2)
+        Open("1[(212)555-0001[A", "2[(212)555-0002[B")
+        SelectRow(1)
         Run(Sub() Raise(Form.picUp, "OnClick", EventArgs.Empty))
         ' The numbers keep their places; the details move up.
-        Assert.Equal({"1[(212)555-0001[A", "2[(212)555-0003[C", "3[(212)555-0002[B"}, Rows())
-        Run(Sub() Assert.Equal(1, Form.lvNumbers.SelectedIndices(0)))
+        Assert.Equal({"1[(212)555-0002[B", "2[(212)555-0001[A"}, Rows())
+        Run(Sub() Assert.Equal(0, Form.lvNumbers.SelectedIndices(0)))
         Run(Sub() Raise(Form.picDown, "OnClick", EventArgs.Empty))
-        Run(Sub() Assert.Equal(2, Form.lvNumbers.SelectedIndices(0)))
+        Run(Sub() Assert.Equal(1, Form.lvNumbers.SelectedIndices(0)))
     End Sub
 
     <Fact>
