@@ -17,7 +17,9 @@ cp "$out/installer/Installer.exe" "$update/update/setup.exe"
 # The tests keep a home of their own. Windows always has the Uninstall key, which
 # frmUpdate.CheckInstall reads; Mono's registry lacks it.
 rm -rf "$out/home"
+# Mono's DownloadFile does not create the folder the update check saves update.txt into.
 for home in ~ "$out/home"; do
+  mkdir -p "$home/magicJackBlocker"
   mkdir -p "$home/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/uninstall"
 done
 

@@ -7,12 +7,6 @@ Public Class UpdateTests
     Private Const UninstallKey As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
     Private ReadOnly WorkingFolder As String = FileIO.SpecialDirectories.MyDocuments & "/magicJackBlocker/"
 
-    Public Sub New()
-        ' The update check downloads into this folder, which Quick Dial or the Update window
-        ' creates as they open; Mono's DownloadFile does not create it.
-        Directory.CreateDirectory(WorkingFolder)
-    End Sub
-
     ''' <summary>
     ''' Each test gets a fresh Update window. Its tray icon goes first, as Exit does it: Mono's
     ''' NotifyIcon does not join the form's components, and one left to be finalized with the
