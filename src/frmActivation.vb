@@ -152,7 +152,7 @@ Public Class frmActivation
         WepComplete = True
     End Sub
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        System.Diagnostics.Process.Start(BuyNowLink)
+        System.Diagnostics.Process.Start("IEXPLORE.EXE", BuyNowLink)
     End Sub
     Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
 
@@ -174,7 +174,7 @@ Public Class frmActivation
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start(BuyNowLink)
+        System.Diagnostics.Process.Start("IEXPLORE.EXE", BuyNowLink)
     End Sub
 
 End Class

@@ -6,18 +6,25 @@ Public Class StartTests
     Private Const ShortcutFile As String = "/magicJack Blocker.lnk"
 
     <Fact>
-    Public Sub StartWritesShortcutAndOpensMainWindowBehindRefusedLicence()
+    Public Sub StartWritesShortcutAndOpensMainWindowBehindRefusedLicenceWhereBuyNowOpensBrowser()
         If File.Exists(ShortcutFile) Then File.Delete(ShortcutFile)
         Dim mainWindows As String() = Windows("^magicJack Blocker$")
         Dim activationWindows As String() = Windows("^Software Key -?[0-9]+$")
-        Using program As Process = Process.Start(New ProcessStartInfo("mono", "MagicJackBlocker.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
+        Dim buyNowLinks As String() = Windows("^Buy Now$")
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", "MagicJackBlocker.exe") With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
             Try
                 Assert.True(WindowShown("^magicJack Blocker$", mainWindows))
                 ' Only a refused licence check shows the activation window, titled with the drive serial.
                 Assert.True(WindowShown("^Software Key -?[0-9]+$", activationWindows))
                 Assert.Contains("MagicJackBlocker.exe", File.ReadAllText(ShortcutFile))
+                ' Buy Now hands the payment address to the browser stand-in; the program goes on.
+                Dim printed As Task(Of String) = program.StandardOutput.ReadLineAsync()
+                Xdotool("mousemove --window " & Windows("^Buy Now$").Except(buyNowLinks).Single() & " 5 5 click 1")
+                Assert.True(printed.Wait(20000))
+                Assert.Equal("Browser stand-in opens: https://www.paypal.com/cgi-bin/webscr?cmd=_s-xclick&hosted_button_id=YOUR_BUTTON_ID", printed.Result)
+                Assert.False(program.WaitForExit(1000))
             Finally
-                program.Kill()
+                If Not program.HasExited Then program.Kill()
             End Try
         End Using
     End Sub
