@@ -194,7 +194,7 @@ Public Class frmQuickDial
         If str = vbYes Then
             lvNumbers.Items.Remove(lvNumbers.SelectedItems(0))
         Else
-            list.Sort()
+            list.Sort(Function(a, b) Val(a).CompareTo(Val(b)))
             Dim num As Object = Val(list(list.Count - 1) + 1)
             cobNumber.Text = num
         End If

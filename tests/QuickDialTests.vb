@@ -80,6 +80,12 @@ Public Class QuickDialTests
         Enter("7", "2125550008", "Other")
         Answering(DialogResult.No, Sub() Form.butSave.PerformClick())
         Assert.Equal({"7[(212)555-0007[New", "8[(212)555-0008[Other"}, File.ReadAllLines(NumberFile))
+        ' The next number follows the highest as a number: 10 after 9.
+        Open("9[(212)555-0009[Nine", "10[(212)555-0010[Ten")
+        SelectRow(0)
+        Enter("5", "2125550011", "Eleven")
+        Assert.Empty(Answering(DialogResult.No, Sub() Form.butSave.PerformClick()))
+        Assert.Equal("11[(212)555-0011[Eleven", File.ReadAllLines(NumberFile).Last())
     End Sub
 
     <Fact>
