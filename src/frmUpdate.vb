@@ -14,7 +14,7 @@ Public Class frmUpdate
     Public DownLoadFileName As String = WorkingFolder & "update.zip"
     Public InstallFileName As String = WorkingFolder & "Install.exe"
     Public UpdateHelp As String = "http://www.updates-site.example/update/update.htm"
-    Public ProgramVersion As String = My.Application.Info.Version.Major & My.Application.Info.Version.Minor & My.Application.Info.Version.Build & My.Application.Info.Version.Revision
+    Public ProgramVersion As String = My.Application.Info.Version.ToString
     Public UpdateVersionNumber As String
     Public FileDownloadName As String
     Public msg As String
@@ -88,7 +88,7 @@ Public Class frmUpdate
                 If intPDF > 0 Then
                     OneLine = Replace(Trim(OneLine), "Version", "")
                     OneLine = Replace(Trim(OneLine), "=", "")
-                    UpdateVersionNumber = Replace(OneLine, ".", "")
+                    UpdateVersionNumber = Trim(OneLine)
                 End If
             End If
         End While
@@ -143,7 +143,7 @@ Err:
         DownloadUpdateInfo()
         If UpdateVersionNumber = Nothing Then
             Exit Sub
-        ElseIf Int(UpdateVersionNumber) > Int(ProgramVersion) Then
+        ElseIf New Version(UpdateVersionNumber) > New Version(ProgramVersion) Then
             Timer1.Enabled = True
             UpdateIcon.Visible = True
         Else

@@ -46,7 +46,7 @@ Public Class UpdateTests
     Public Sub CheckForUpdateShowsTrayIconWhenNewer()
         Run(Sub()
                 App.Forms.frmUpdate.CheckForUpdate()
-                Assert.Equal("1100", App.Forms.frmUpdate.UpdateVersionNumber)
+                Assert.Equal("1.1.0.0", App.Forms.frmUpdate.UpdateVersionNumber)
                 Assert.True(App.Forms.frmUpdate.UpdateIcon.Visible)
                 Assert.True(App.Forms.frmUpdate.Timer1.Enabled)
             End Sub)
@@ -55,10 +55,20 @@ Public Class UpdateTests
     <Fact>
     Public Sub CheckForUpdateIgnoresVersionNotNewer()
         Run(Sub()
-                App.Forms.frmUpdate.ProgramVersion = "1100"
+                App.Forms.frmUpdate.ProgramVersion = "1.1.0.0"
                 App.Forms.frmUpdate.CheckForUpdate()
                 Assert.False(App.Forms.frmUpdate.UpdateIcon.Visible)
                 Assert.False(App.Forms.frmUpdate.Timer1.Enabled)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdateComparesVersionsPartByPart()
+        Run(Sub()
+                ' 1.1.0.0 is newer than 1.0.10.0, though "1100" is less than "10100".
+                App.Forms.frmUpdate.ProgramVersion = "1.0.10.0"
+                App.Forms.frmUpdate.CheckForUpdate()
+                Assert.True(App.Forms.frmUpdate.UpdateIcon.Visible)
             End Sub)
     End Sub
 
