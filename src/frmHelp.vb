@@ -24,6 +24,7 @@ Public Class frmHelp
         control.DrawToBitmap(b, New Rectangle(0, 0, control.Width, control.Height))
         b.Save(fileName, ImageFormat.Jpeg)
         b.Dispose()
+        g.Dispose()
     End Sub
 
     ''' <summary>
