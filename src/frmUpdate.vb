@@ -68,6 +68,7 @@ Public Class frmUpdate
         Else
             msg = MsgBox("Site is currently down! Heading to alt site. Please make sure to read How to upgrade before installing new version.", MsgBoxStyle.Information, "Heading to Alt Site")
             Process.Start("IEXPLORE.EXE", AltSite)
+            objHttpResponse.Close()
             Exit Sub
         End If
 
@@ -169,7 +170,7 @@ Err:
         End If
 
         labDownloaded.Text = "Downloaded " & Math.Round(position / 1024, 2) & " KB of " & Math.Round(length / 1024, 2) _
-        & "KB (" & ProgressBar1.Value & "%) " & strSpeed
+        & "KB (" & percent & "%) " & strSpeed
         ProgressBar1.Value = percent
 
     End Sub
@@ -295,7 +296,7 @@ Err:
             ' Reads data from the BUFFER.  
             actualReceived = objHttpResponse.GetResponseStream().Read(localBuffer, 0, BLOCK_SIZE)
             bytesReceived += actualReceived
-            percentDone = CShort((bytesReceived * 100) / fileLength)
+            percentDone = CShort((bytesReceived * 100L) / fileLength)
             Invoke(cachain, fileLength, bytesReceived, percentDone, speed)
             ' Determines the end of data and jumps out of the loop.  
 
@@ -329,7 +330,7 @@ Err:
         ' The Download has completed.  
         Dim cachain3 As frmUpdate.DownloadCompleteSafe
         cachain3 = AddressOf Me.DownloadComplete
-        Invoke(cachain3)
+        Invoke(cachain3, False)
 
     End Sub
 
@@ -345,7 +346,7 @@ Err:
         update = WorkingFolder & "update"
         Dim cmdPathCommand As String
         cmdPathCommand = "7za x " & """" & DownLoadFileName & """" & " " & """" & "-o" & update & Chr(34) & " -aoa"
-        Shell(cmdPathCommand)
+        Shell(cmdPathCommand, AppWinStyle.MinimizedFocus, True)
     End Sub
 
     Private Sub UpdateIcon_BalloonTipClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles UpdateIcon.BalloonTipClicked
@@ -441,7 +442,7 @@ Err:
             ' Reads data from the BUFFER.  
             actualReceived = objHttpResponse.GetResponseStream().Read(localBuffer, 0, BLOCK_SIZE)
             bytesReceived += actualReceived
-            percentDone = CShort((bytesReceived * 100) / fileLength)
+            percentDone = CShort((bytesReceived * 100L) / fileLength)
             Invoke(cachain, fileLength, bytesReceived, percentDone, speed)
             ' Determines the end of data and jumps out of the loop.  
 
@@ -475,7 +476,7 @@ Err:
         ' The Download has completed.  
         Dim cachain3 As frmUpdate.DownloadCompleteSafe
         cachain3 = AddressOf Me.DownloadComplete
-        Invoke(cachain3)
+        Invoke(cachain3, False)
 
     End Sub
 

@@ -114,7 +114,6 @@ Public Class UpdateTests
                 Assert.Equal(100, App.Forms.frmUpdate.ProgressBar1.Value)
                 Assert.Equal("Install", App.Forms.frmUpdate.Button1.Text)
             End Sub)
-        ' 7za runs beside the program.
         Assert.True(WaitFor(Function() File.Exists(WorkingFolder & "update/setup.exe")))
         Assert.Empty(Answering(DialogResult.OK, Sub() App.Forms.frmUpdate.Button1.PerformClick()))
         Assert.True(InstallerRanAs("setup.exe", runs))
