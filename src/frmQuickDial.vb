@@ -101,7 +101,7 @@ Public Class frmQuickDial
         End If
 
     End Sub
-    Private Sub frmQuickDail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmQuickDial_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtAreaCode.Text = My.Settings.AreaCode
         Try
@@ -354,7 +354,7 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picHelp.Click
+    Private Sub picHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picHelp.Click
         frmHelp.Show()
     End Sub
 
@@ -377,7 +377,7 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvNumbers.ColumnClick
+    Private Sub lvNumbers_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvNumbers.ColumnClick
         Console.WriteLine("Column Click")
         Dim column As ColumnHeader = lvNumbers.Columns.Item(e.Column)
         Dim order As SortOrder
@@ -422,7 +422,7 @@ Public Class frmQuickDial
         lvNumbers.Sort()
     End Sub
 
-    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvNumbers.SelectedIndexChanged
+    Private Sub lvNumbers_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvNumbers.SelectedIndexChanged
         'populates the combobox and textboxes when selecting listview
 
         If lvNumbers.SelectedItems.Count = 0 Then Exit Sub
@@ -439,7 +439,7 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub MaskedTextBox2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAreaCode.KeyUp
+    Private Sub txtAreaCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAreaCode.KeyUp
 
 
         Dim tmpnumber As String = Trim(Replace(txtAreaCode.Text, "_", ""))
@@ -456,7 +456,7 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub MaskedTextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPhoneNumber.KeyUp
+    Private Sub txtPhoneNumber_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPhoneNumber.KeyUp
 
         'change colour of the textbox to indicate if there is enough digits to allow save or add.
 
@@ -473,7 +473,7 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub MaskedTextBox1_MaskInputRejected(ByVal sender As Object, ByVal e As System.Windows.Forms.MaskInputRejectedEventArgs) Handles txtPhoneNumber.MaskInputRejected
+    Private Sub txtPhoneNumber_MaskInputRejected(ByVal sender As Object, ByVal e As System.Windows.Forms.MaskInputRejectedEventArgs) Handles txtPhoneNumber.MaskInputRejected
 
     End Sub
 
@@ -543,18 +543,18 @@ Public Class frmQuickDial
 
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
+    Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         butDelete.Enabled = False
         butSave.Enabled = True
     End Sub
 
 
-    Private Sub MaskedTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPhoneNumber.TextChanged
+    Private Sub txtPhoneNumber_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPhoneNumber.TextChanged
         butDelete.Enabled = False
         butSave.Enabled = True
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobNumber.SelectedIndexChanged
+    Private Sub cobNumber_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobNumber.SelectedIndexChanged
         butDelete.Enabled = False
         butSave.Enabled = True
     End Sub
@@ -627,7 +627,7 @@ Public Class frmQuickDial
         My.Computer.Audio.Play("tick.wav", AudioPlayMode.WaitToComplete)
     End Sub
 
-    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picExit.Click
+    Private Sub picExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picExit.Click
 
         On Error Resume Next
 
