@@ -27,10 +27,10 @@ Public Class frmQuickDial
         If lvNumbers.Items.Count = 0 Then Exit Sub
 
         'get last item
-        Dim firstitem As String = lvNumbers.Items(lvNumbers.Items.Count - 1).SubItems(0).Text
+        Dim lastNumber As String = lvNumbers.Items(lvNumbers.Items.Count - 1).SubItems(0).Text
 
         'add 1 to it
-        Dim num As Integer = Val(firstitem) + 1
+        Dim num As Integer = Val(lastNumber) + 1
         ' Str adds a leading space. A last row of "7" gives " 8" as the text and " 8" through "
         ' 12" as the five choices.
         cobNumber.Text = Str(num)
@@ -51,7 +51,6 @@ Public Class frmQuickDial
         'open file, read in numbers and put in listview
         Dim loc As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\magicJackBlocker\number.txt"
         Dim inarray As Array
-        Dim num As Integer = 0
         Dim textline As String = ""
         ' FileOpened is held True only between FileOpen and FileClose. Each reader and writer in
         ' this form sets and clears it the same way.
@@ -61,22 +60,21 @@ Public Class frmQuickDial
             textline = LineInput(1)
             If textline = "" Then
             Else
-                num = num + 1
                 ' Each non-empty line holds number[phone[name. Only three fields are read, so text
                 ' after a further "[" in a name is dropped. A line with fewer than two "[" raises
                 ' an index error.
                 inarray = Split(textline, "[")
-                Dim item204 As New ListViewItem
+                Dim row As New ListViewItem
 
                 ' A leading "*" is removed so the first column holds bare digits, matching how Add
                 ' compares numbers.
-                item204.Text = Replace(inarray(0), "*", "")
+                row.Text = Replace(inarray(0), "*", "")
 
-                item204.SubItems.Add(inarray(1))
-                item204.SubItems.Add(inarray(2))
+                row.SubItems.Add(inarray(1))
+                row.SubItems.Add(inarray(2))
 
 
-                lvNumbers.Items.Add(item204)
+                lvNumbers.Items.Add(row)
             End If
         Loop
 
@@ -137,26 +135,24 @@ Public Class frmQuickDial
         Dim tmpnumber As String
         Dim x As Integer
         Dim y As Integer
-        Dim listnumber As String = ""
         x = FreeFile()
         If lvNumbers.SelectedItems.Count = 0 Then Exit Sub
 
 
-        Dim listnum As String = lvNumbers.SelectedItems(0).Text
-        Dim str As MsgBoxResult
+        Dim answer As MsgBoxResult
         If cobNumber.Text = "" Then
-            str = MsgBox("Quick Dial Number has not been entered.", vbInformation, "Quick Dial Number has not been entered.")
+            MsgBox("Quick Dial Number has not been entered.", vbInformation, "Quick Dial Number has not been entered.")
             Exit Sub
         End If
         If txtName.Text = "" Then
-            str = MsgBox("A name has not been entered.", vbInformation, "Name has not been entered.")
+            MsgBox("A name has not been entered.", vbInformation, "Name has not been entered.")
             Exit Sub
         End If
 
         Select Case txtPhoneNumber.BackColor
 
             Case Is = Color.Red
-                str = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                 Exit Sub
 
             Case Is = Color.White
@@ -166,32 +162,31 @@ Public Class frmQuickDial
                 tmpnumber = Trim(Replace(tmpnumber, ")", ""))
                 tmpnumber = Trim(Replace(tmpnumber, "-", ""))
                 If Not Len(tmpnumber) = 10 Then
-                    str = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                    MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                     Exit Sub
                 End If
 
         End Select
 
         Dim digit As String = Trim(Replace(cobNumber.Text, "*", ""))
-        Dim qdnumlist As Boolean = IsNumeric(digit)
-        If qdnumlist = False Then
-            str = MsgBox("You have not entered a vaild Quick Dial Number.", vbInformation, "Invalid Quick Dial Number.")
+        If Not IsNumeric(digit) Then
+            MsgBox("You have not entered a vaild Quick Dial Number.", vbInformation, "Invalid Quick Dial Number.")
             Exit Sub
         End If
 
 
         Dim list As New List(Of String)
-        ' str is set only when a row matches. If none matches, it keeps its default and the Else
+        ' answer is set only when a row matches. If none matches, it keeps its default and the Else
         ' branch below runs.
         For y = 0 To lvNumbers.Items.Count - 1
             list.Add(lvNumbers.Items(y).SubItems(0).Text)
             If lvNumbers.Items(y).SubItems(0).Text = digit Then
-                str = MsgBox("The Quick Dial digit number " & digit & " has already been used. Would you like to updated it?", vbYesNo, "Save Number")
+                answer = MsgBox("The Quick Dial digit number " & digit & " has already been used. Would you like to updated it?", vbYesNo, "Save Number")
             End If
         Next
         ' With Yes, the selected row is the one removed. Any other answer, or no matching row,
         ' keeps the selected row and gives the new entry a new number.
-        If str = vbYes Then
+        If answer = vbYes Then
             lvNumbers.Items.Remove(lvNumbers.SelectedItems(0))
         Else
             list.Sort(Function(a, b) Val(a).CompareTo(Val(b)))
@@ -200,13 +195,13 @@ Public Class frmQuickDial
         End If
 
 
-        Dim item101 As New ListViewItem(digit)
+        Dim row As New ListViewItem(digit)
 
 
-        item101.Text = cobNumber.Text
-        item101.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
-        item101.SubItems.Add(txtName.Text)
-        lvNumbers.Items.Add(item101)
+        row.Text = cobNumber.Text
+        row.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
+        row.SubItems.Add(txtName.Text)
+        lvNumbers.Items.Add(row)
 
 
         frmMain.FileOpened = True
@@ -236,7 +231,6 @@ Public Class frmQuickDial
 
         Dim x As Integer
         Dim y As Integer
-        Dim listnumber As String = ""
         x = FreeFile()
         If lvNumbers.SelectedItems.Count = 0 Then Exit Sub
 
@@ -271,14 +265,13 @@ Public Class frmQuickDial
         Dim x As Integer = FreeFile()
 
         Dim y As Integer
-        Dim q As String
 
         If cobNumber.Text = "" Then
-            q = MsgBox("Quick Dial Number has not been entered.", vbInformation, "Quick Dial Number has not been entered.")
+            MsgBox("Quick Dial Number has not been entered.", vbInformation, "Quick Dial Number has not been entered.")
             Exit Sub
         End If
         If txtName.Text = "" Then
-            q = MsgBox("A name has not been entered.", vbInformation, "Name has not been entered.")
+            MsgBox("A name has not been entered.", vbInformation, "Name has not been entered.")
             Exit Sub
         End If
 
@@ -286,7 +279,7 @@ Public Class frmQuickDial
         ' digits were counted. The length is counted again here.
         Select Case txtPhoneNumber.BackColor
             Case Is = Color.Red
-                q = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                 Exit Sub
             Case Is = Color.White
                 Dim tmpnumber As String
@@ -299,7 +292,7 @@ Public Class frmQuickDial
                 tmpnumber = Trim(Replace(tmpnumber, ")", ""))
                 tmpnumber = Trim(Replace(tmpnumber, "-", ""))
                 If Not Len(tmpnumber) = 10 Then
-                    q = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                    MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                     Exit Sub
                 End If
         End Select
@@ -307,9 +300,8 @@ Public Class frmQuickDial
         ' Trim removes the leading space Str puts on suggested numbers, and "*" is dropped so "*5"
         ' and "5" compare equal.
         Dim qdnum As String = Trim(Replace(cobNumber.Text, "*", ""))
-        Dim qdnumlist As Boolean = IsNumeric(qdnum)
-        If qdnumlist = False Then
-            q = MsgBox("You have not entered a vaild Quick Dial Number.", vbInformation, "Invalid Quick Dial Number.")
+        If Not IsNumeric(qdnum) Then
+            MsgBox("You have not entered a vaild Quick Dial Number.", vbInformation, "Invalid Quick Dial Number.")
             Exit Sub
         End If
 
@@ -318,18 +310,18 @@ Public Class frmQuickDial
         ' nothing written.
         For y = 0 To lvNumbers.Items.Count - 1
             If lvNumbers.Items(y).SubItems(0).Text = qdnum Then
-                q = MsgBox("The digit " & qdnum & " has already been used please select a new one.", vbInformation, "Invalid digit.")
+                MsgBox("The digit " & qdnum & " has already been used please select a new one.", vbInformation, "Invalid digit.")
                 Exit Sub
             End If
         Next
 
-        Dim item203 As New ListViewItem(qdnum)
+        Dim row As New ListViewItem(qdnum)
         ' Only spaces are removed, so the list and file keep the mask literals, as in
         ' "(123)456-7890".
-        item203.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
-        item203.SubItems.Add(txtName.Text)
+        row.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
+        row.SubItems.Add(txtName.Text)
 
-        lvNumbers.Items.Add(item203)
+        lvNumbers.Items.Add(row)
 
         frmMain.FileOpened = True
         ' Output mode truncates the file, and every row is written back in the current list order.
@@ -484,8 +476,6 @@ Public Class frmQuickDial
         Dim tmpnumber As String
         Dim x As Integer
         Dim y As Integer
-        Dim str As String
-        Dim listnumber As String = ""
         x = FreeFile()
         If lvNumbers.SelectedItems.Count = 0 Then Exit Sub
         If cobNumber.Text = "" Then Exit Sub
@@ -494,7 +484,7 @@ Public Class frmQuickDial
         Select Case txtPhoneNumber.BackColor
 
             Case Is = Color.Red
-                str = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                 Exit Sub
             Case Is = Color.White
                 tmpnumber = Trim(Replace(txtPhoneNumber.Text, "_", ""))
@@ -503,7 +493,7 @@ Public Class frmQuickDial
                 tmpnumber = Trim(Replace(tmpnumber, ")", ""))
                 tmpnumber = Trim(Replace(tmpnumber, "-", ""))
                 If Not Len(tmpnumber) = 10 Then
-                    str = MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
+                    MsgBox("A complete phone number has not been entered.", vbInformation, "Invalid phone number.")
                     Exit Sub
                 End If
 
@@ -518,11 +508,11 @@ Public Class frmQuickDial
             digit = cobNumber.Text
         End If
 
-        Dim item101 As New ListViewItem(digit)
-        item101.Text = cobNumber.Text
-        item101.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
-        item101.SubItems.Add(txtName.Text)
-        lvNumbers.Items.Add(item101)
+        Dim row As New ListViewItem(digit)
+        row.Text = cobNumber.Text
+        row.SubItems.Add(Replace(txtPhoneNumber.Text, " ", ""))
+        row.SubItems.Add(txtName.Text)
+        lvNumbers.Items.Add(row)
 
 
         frmMain.FileOpened = True
