@@ -53,18 +53,18 @@ Public Class frmUpdate
 
         Dim objHttpRequest As HttpWebRequest
         Dim objHttpResponse As HttpWebResponse
-        Dim objHttpServer As String
-        Dim intPDF As Integer
+        Dim siteStatus As String
+        Dim versionAt As Integer
 
         'GET THE WEBPAGE
         objHttpRequest = HttpWebRequest.Create(SiteCheckAddress)
         objHttpResponse = objHttpRequest.GetResponse
 
 
-        'GET THE SERVER
-        objHttpServer = objHttpResponse.StatusDescription
+        'GET THE STATUS
+        siteStatus = objHttpResponse.StatusDescription
 
-        If objHttpServer = "OK" Then
+        If siteStatus = "OK" Then
         Else
             msg = MsgBox("Site is currently down! Heading to alt site. Please make sure to read How to upgrade before installing new version.", MsgBoxStyle.Information, "Heading to Alt Site")
             Process.Start("IEXPLORE.EXE", AltSite)
@@ -78,15 +78,15 @@ Public Class frmUpdate
         End If
         My.Computer.Network.DownloadFile(UpdateFileName, _
                            SaveFileName)
-        intPDF = 0
+        versionAt = 0
         Dim OneLine As String = ""
         FileOpen(1, SaveFileName, OpenMode.Input)
         While Not EOF(1)
             OneLine = LineInput(1)
             If OneLine = "" Then
             Else
-                intPDF = InStr(1, UCase(OneLine), "ERSION")
-                If intPDF > 0 Then
+                versionAt = InStr(1, UCase(OneLine), "ERSION")
+                If versionAt > 0 Then
                     OneLine = Replace(Trim(OneLine), "Version", "")
                     OneLine = Replace(Trim(OneLine), "=", "")
                     UpdateVersionNumber = Trim(OneLine)
@@ -110,14 +110,14 @@ Err:
         Dim UninstallKey As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\", sName As String, sKey As String
         Using oReg As RegistryKey = Registry.CurrentUser.OpenSubKey(UninstallKey)
             For Each sName In oReg.GetSubKeyNames()
-                Dim sValueNameA As Object, sValueNameB As Object, sValueNameC As Object
+                Dim displayName As Object, displayVersion As Object, uninstallString As Object
                 sKey = "HKEY_CURRENT_USER\" & UninstallKey & sName
-                sValueNameA = My.Computer.Registry.GetValue(sKey, "DisplayName", "NA")
-                sValueNameB = My.Computer.Registry.GetValue(sKey, "DisplayVersion", "NA")
-                sValueNameC = My.Computer.Registry.GetValue(sKey, "UninstallString", "NA")
-                If sValueNameA.ToString = ProgramName Then
+                displayName = My.Computer.Registry.GetValue(sKey, "DisplayName", "NA")
+                displayVersion = My.Computer.Registry.GetValue(sKey, "DisplayVersion", "NA")
+                uninstallString = My.Computer.Registry.GetValue(sKey, "UninstallString", "NA")
+                If displayName.ToString = ProgramName Then
                     msg = MsgBox("You must first uninstall the old Version.", MsgBoxStyle.Information, "Please uninstall old version")
-                    Shell(sValueNameC)
+                    Shell(uninstallString)
                     Exit Sub
                 End If
             Next
@@ -237,9 +237,9 @@ Err:
     Private Sub frmUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Text = ProgramName
         UpdateIcon.Text = ProgramName
-        Dim ScrePic As Boolean
-        ScrePic = My.Computer.FileSystem.DirectoryExists(WorkingFolder)
-        If ScrePic = False Then My.Computer.FileSystem.CreateDirectory(WorkingFolder)
+        Dim folderExists As Boolean
+        folderExists = My.Computer.FileSystem.DirectoryExists(WorkingFolder)
+        If folderExists = False Then My.Computer.FileSystem.CreateDirectory(WorkingFolder)
         Dim myScreens As Screen() = Screen.AllScreens
         Top = myScreens(0).WorkingArea.Height - Height - 5
         Left = myScreens(0).WorkingArea.Width - Width - 5
@@ -264,9 +264,9 @@ Err:
 
         Dim fileLength As Long = objHttpResponse.ContentLength
 
-        Dim cachain As frmUpdate.ChangeTextsSafe
-        cachain = AddressOf Me.ChangeTexts
-        Invoke(cachain, fileLength, 0, 0, 0)
+        Dim showProgress As frmUpdate.ChangeTextsSafe
+        showProgress = AddressOf Me.ChangeTexts
+        Invoke(showProgress, fileLength, 0, 0, 0)
 
         Dim localBuffer As Byte()
         Dim bytesReceived As Integer = 0
@@ -297,7 +297,7 @@ Err:
             actualReceived = objHttpResponse.GetResponseStream().Read(localBuffer, 0, BLOCK_SIZE)
             bytesReceived += actualReceived
             percentDone = CShort((bytesReceived * 100L) / fileLength)
-            Invoke(cachain, fileLength, bytesReceived, percentDone, speed)
+            Invoke(showProgress, fileLength, bytesReceived, percentDone, speed)
             ' Determines the end of data and jumps out of the loop.  
 
             If actualReceived = 0 Then
@@ -328,9 +328,9 @@ Err:
         LocalStream.Close()
 
         ' The Download has completed.  
-        Dim cachain3 As frmUpdate.DownloadCompleteSafe
-        cachain3 = AddressOf Me.DownloadComplete
-        Invoke(cachain3, False)
+        Dim showComplete As frmUpdate.DownloadCompleteSafe
+        showComplete = AddressOf Me.DownloadComplete
+        Invoke(showComplete, False)
 
     End Sub
 
@@ -345,7 +345,7 @@ Err:
         Dim update
         update = WorkingFolder & "update"
         Dim cmdPathCommand As String
-        cmdPathCommand = "7za x " & """" & DownLoadFileName & """" & " " & """" & "-o" & update & Chr(34) & " -aoa"
+        cmdPathCommand = "7za x " & """" & DownLoadFileName & """" & " " & """" & "-o" & update & """" & " -aoa"
         Shell(cmdPathCommand, AppWinStyle.MinimizedFocus, True)
     End Sub
 
@@ -410,9 +410,9 @@ Err:
 
         Dim fileLength As Long = objHttpResponse.ContentLength
 
-        Dim cachain As frmUpdate.ChangeTextsSafe
-        cachain = AddressOf Me.ChangeTexts
-        Invoke(cachain, fileLength, 0, 0, 0)
+        Dim showProgress As frmUpdate.ChangeTextsSafe
+        showProgress = AddressOf Me.ChangeTexts
+        Invoke(showProgress, fileLength, 0, 0, 0)
 
         Dim localBuffer As Byte()
         Dim bytesReceived As Integer = 0
@@ -443,7 +443,7 @@ Err:
             actualReceived = objHttpResponse.GetResponseStream().Read(localBuffer, 0, BLOCK_SIZE)
             bytesReceived += actualReceived
             percentDone = CShort((bytesReceived * 100L) / fileLength)
-            Invoke(cachain, fileLength, bytesReceived, percentDone, speed)
+            Invoke(showProgress, fileLength, bytesReceived, percentDone, speed)
             ' Determines the end of data and jumps out of the loop.  
 
             If actualReceived = 0 Then
@@ -474,9 +474,9 @@ Err:
         LocalStream.Close()
 
         ' The Download has completed.  
-        Dim cachain3 As frmUpdate.DownloadCompleteSafe
-        cachain3 = AddressOf Me.DownloadComplete
-        Invoke(cachain3, False)
+        Dim showComplete As frmUpdate.DownloadCompleteSafe
+        showComplete = AddressOf Me.DownloadComplete
+        Invoke(showComplete, False)
 
     End Sub
 
