@@ -94,7 +94,6 @@ Public Class frmHelp
     Private Sub LoadHelpMenu()
         Dim Str As String
         Dim StringArray As Array
-        Dim i As Integer
 
         Me.HelpMenuToolStripMenuItem.DropDownItems.Clear()
 
@@ -138,8 +137,7 @@ Public Class frmHelp
     End Sub
 
     Private Sub frmHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim hwndstatus As Object
-        Dim statuscheck As Boolean
+        Dim networkUp As Boolean
 
         Me.Text = ProgramName & " " & "Online Help"
 
@@ -153,12 +151,12 @@ Public Class frmHelp
         '==============================================================
         'Is the network connection up?
         '==============================================================
-        hwndstatus = My.Computer.Network.IsAvailable
+        networkUp = My.Computer.Network.IsAvailable
 
 
         ' IsAvailable only reports that a network connection exists. It does not show that the
         ' help site can be reached.
-        If hwndstatus = False Then
+        If networkUp = False Then
             'We are not connected to the intetnet so build the Menu
             'based upon the last known help.
             LoadHelpMenu()
@@ -167,11 +165,11 @@ Public Class frmHelp
             'We have network connection so check to see if we have an
             'online connection and try to download the current help
             'details.
-            If My.Computer.FileSystem.FileExists((HelpInfo)) = True Then
+            If My.Computer.FileSystem.FileExists(HelpInfo) = True Then
                 ' Removing the old list first means a download that leaves no file makes
                 ' LoadHelpMenu fall back to "Online Help Unavailable" instead of showing an
                 ' out-of-date list.
-                FileIO.FileSystem.DeleteFile((HelpInfo), Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
+                FileIO.FileSystem.DeleteFile(HelpInfo, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
                                           Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
 
