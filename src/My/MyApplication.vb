@@ -18,7 +18,6 @@ Namespace My
                 IO.File.Delete(strStartAll)
             End If
             'create a shortcut
-            linkFile = ""
             objShell = CreateObject("WScript.Shell")
             strStartMenu = objShell.SpecialFolders("Startup")
             linkFile = strStartAll
@@ -47,19 +46,19 @@ LoadError:
             Dim errorTime As String
             Dim errorEnvironment As String
             Dim OSVer As String
-            Dim bitSystem As String
-            Dim bit32 As Boolean
+            Dim systemFolder As String
+            Dim is64Bit As Boolean
 
-            bitSystem = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
+            systemFolder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
             ' Upper-casing lets the case-sensitive Replace match, e.g. "C:\Windows\System32"
             ' becomes "C:\WINDOWS".
-            windowsFolder = Replace(UCase(bitSystem), "\SYSTEM32", "")
+            windowsFolder = Replace(UCase(systemFolder), "\SYSTEM32", "")
             systemFolder64 = windowsFolder & "\SysWoW64"
             OSVer = System.Environment.OSVersion.VersionString
             errorEnvironment = Nothing
             ' A SysWoW64 folder is taken to mean 64-bit Windows.
-            bit32 = My.Computer.FileSystem.DirectoryExists(systemFolder64)
-            If bit32 = True Then
+            is64Bit = My.Computer.FileSystem.DirectoryExists(systemFolder64)
+            If is64Bit = True Then
                 errorEnvironment = "64"
             Else
                 errorEnvironment = "32"
