@@ -122,7 +122,7 @@ Public Class frmActivation
         Text = "Software Key " & SerialNum
         ComputerName = SerialNum
     End Sub
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmActivation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Height = FormH
         TopMost = True
         labDiscription.Text = DisplayText
