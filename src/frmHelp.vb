@@ -19,12 +19,10 @@ Public Class frmHelp
     ''' next to them.
     ''' </summary>
     Private Sub CreateImage(ByVal control As Control, ByVal fileName As String)
-        Dim g As System.Drawing.Graphics = control.CreateGraphics
         Dim b As New Bitmap(control.Width, control.Height)
         control.DrawToBitmap(b, New Rectangle(0, 0, control.Width, control.Height))
         b.Save(fileName, ImageFormat.Jpeg)
         b.Dispose()
-        g.Dispose()
     End Sub
 
     ''' <summary>
