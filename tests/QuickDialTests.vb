@@ -80,7 +80,7 @@ Public Class QuickDialTests
         Enter("7", "2125550008", "Other")
         Answering(DialogResult.No, Sub() Form.butSave.PerformClick())
         Assert.Equal({"7[(212)555-0007[New", "8[(212)555-0008[Other"}, File.ReadAllLines(NumberFile))
-        ' The next number follows the highest as a number: 10 after 9.
+        ' The next number follows the highest as a number: 11 after 9 and 10.
         Open("9[(212)555-0009[Nine", "10[(212)555-0010[Ten")
         SelectRow(0)
         Enter("5", "2125550011", "Eleven")
